@@ -42,7 +42,7 @@ start() {
     echo $! > tmp/fastcgi.pid
     nginx -p "$root/" -c conf/nginx.conf
     for i in $(seq 60); do
-        curl -s -o /dev/null http://127.0.0.1:8080/SignIn.aspx && break
+        curl -sf -o /dev/null http://127.0.0.1:8080/SignIn.aspx && break
         sleep 1
     done
     echo "Site: http://127.0.0.1:8080/SM/LeadPatientMapping.aspx"
