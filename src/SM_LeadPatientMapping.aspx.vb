@@ -16,6 +16,7 @@ Imports System.Data.SqlClient
 Partial Public Class SM_LeadPatientMapping
     Inherits System.Web.UI.Page
     Private _genFun As New GenFunction
+    Private _PtCheckFailed As Boolean
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
@@ -71,7 +72,7 @@ Partial Public Class SM_LeadPatientMapping
         End Try
     End Sub
 
-    Protected Sub btnSearchDate_ServerClick(sender As Object, e As EventArgs) Handles btnSearchDate.ServerClick
+    Protected Sub btnSearchDate_ServerClick(sender As Object, e As EventArgs) Handles btnSearchDate.ServerClick, btnSearch.Click
         FillRepeater()
     End Sub
 
@@ -165,7 +166,7 @@ Partial Public Class SM_LeadPatientMapping
 
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , " & "Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex)
-            _genFun.RunScript(Me, "showerror('Error','Failed to load list ');")
+            _genFun.RunScript(Me, "ShowError('Error','Failed to load list ');")
         Finally
 
         End Try
@@ -244,17 +245,20 @@ Partial Public Class SM_LeadPatientMapping
 
                         If ConvertedPtNo <> "" Then
                             If ValidationForPt(ConvertedPtNo) = False Then
+                                _PtCheckFailed = True
                                 DirectCast(rptPatientMapping.Items(CntIs).FindControl("txtPatientID"), HtmlInputText).Focus()
                                 Exit Sub
 
                             End If
                         Else
                             RunScript("ShowError('Warning','Enter Patient ID');", True)
+                            _PtCheckFailed = True
                             DirectCast(rptPatientMapping.Items(CntIs).FindControl("txtPatientID"), HtmlInputText).Focus()
                         End If
                     Else
                         DirectCast(rptPatientMapping.Items(CntIs).FindControl("txtPatientID"), HtmlInputText).Focus()
                         RunScript("ShowError('Warning','Enter Valid Patient ID');", True)
+                        _PtCheckFailed = True
 
                     End If
                 End If
@@ -318,6 +322,9 @@ Partial Public Class SM_LeadPatientMapping
             Dim _LeadPt As New ReadyToMapLead
             If rptPatientMapping.Visible = True Then
                 btPatientSearch_ServerClick(btPatientSearch, Nothing)
+                If _PtCheckFailed Then
+                    Exit Sub
+                End If
                 Dim RptBnds As RepeaterItemCollection = rptPatientMapping.Items
                 Dim rCntRpt As Integer
                 Dim CheckIntg As Boolean

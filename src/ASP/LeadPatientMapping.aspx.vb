@@ -7,6 +7,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class sm_leadpatientmapping_aspx
         Inherits Global.SM_LeadPatientMapping
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These three fields are Shared, so the string resource and the dependency list are built
@@ -72,8 +73,7 @@ Namespace ASP
             __w.Write(BTNsaveAll.ClientID)
             __w.Write("').trigger(""click"");" & vbCrLf & "        }" & vbCrLf & "        function GetInfo() {" & vbCrLf & "           // $('input[id*=BTNSave]').attr('disabled', 'disabled');           " & vbCrLf & "            $('#")
             ' GetInfo looks up btnSearchDate by ClientID. That button lives inside DivHead, which
-            ' starts with Visible = False, so it is absent from the markup until server code shows
-            ' DivHead.
+            ' is rendered but hidden by CSS, so the script can click it.
             __w.Write(btnSearchDate.ClientID)
             Me.WriteUTF8ResourceString(__w, 9517, 9678, True)
         End Sub
@@ -151,10 +151,9 @@ Namespace ASP
             DivHead = ctrl
             ctrl.TemplateControl = Me
             ctrl.ID = "DivHead"
-            CType(ctrl, IAttributeAccessor).SetAttribute("style", "margin-left: 25% !important; width: 38% !important;     margin-top: -26px;")
-            ' Visible = False keeps this div and btnSearchDate out of the rendered markup
-            ' entirely, not merely hidden by CSS.
-            ctrl.Visible = False
+            ' display:none hides this div and btnSearchDate, but they are still rendered, so
+            ' script can trigger the button's click and its server-side postback.
+            CType(ctrl, IAttributeAccessor).SetAttribute("style", "margin-left: 25% !important; width: 38% !important;     margin-top: -26px; display: none;")
             Dim searchDateButton As HtmlInputButton
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl("    " & vbCrLf & "                 " & vbCrLf & "                <span id="""" class="""" style=""cursor: default; margin-left: 10px; font-size: 12px; padding-right: 30px; font-weight: bold; color: black;"">Date</span>" & vbCrLf & "                      " & vbCrLf & "                "))
@@ -459,10 +458,9 @@ Namespace ASP
             Dim container As RepeaterItem
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             container = CType(target.BindingContainer, RepeaterItem)
-            ' CDate throws on a DBNull ldd_date. One row without a date therefore stops the whole
-            ' repeater from binding. The date string is the only value in this literal that is not
-            ' HTML-encoded.
-            target.SetDataBoundString(0, Convert.ToString(New GenFunction().GetDateString(CDate(container.DataItem("ldd_date")), "dd/MM/yyyy"), CultureInfo.CurrentCulture))
+            ' DateNullCheck gives "" for a DBNull ldd_date, so a row without a date still binds.
+            ' The date string is the only value in this literal that is not HTML-encoded.
+            target.SetDataBoundString(0, Convert.ToString(DateNullCheck(container.DataItem("ldd_date")), CultureInfo.CurrentCulture))
             target.SetDataBoundString(1, HttpUtility.HtmlEncode(Convert.ToString(container.DataItem("ldc_no"), CultureInfo.CurrentCulture)))
         End Sub
 
