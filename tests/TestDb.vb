@@ -1,6 +1,9 @@
 Imports System.Configuration
 Imports Npgsql
 
+' The tests share one site and database: they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Puts the tests' own rows into the database that App.config names.
 ''' </summary>
