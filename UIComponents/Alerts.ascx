@@ -1,5 +1,5 @@
 <%@ Control Language="C#" %>
-<div id="divAlert" style="display: none; position: fixed; top: 12px; right: 12px; z-index: 1000; padding: 8px 12px; border: 1px solid #999; background: #fffbe6;">
+<div id="divAlert" style="display: none; position: fixed; bottom: 12px; right: 12px; z-index: 1000; padding: 8px 12px; border: 1px solid #999; background: #fffbe6;">
     <b id="lblAlertKind"></b>: <span id="lblAlertText"></span>
     <a href="#" onclick="$('#divAlert').hide(); return false;">[x]</a>
 </div>
