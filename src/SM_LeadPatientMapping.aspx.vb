@@ -153,7 +153,7 @@ Partial Public Class SM_LeadPatientMapping
                 SarchCndtn += " and to_date('" & ToDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
             End If
             dtLeadSearch = objBLeadManagement.LeadeSearch(SarchCndtn)
-            If Not IsNothing(dtLeadSearch) And dtLeadSearch.Rows.Count > 0 Then
+            If Not IsNothing(dtLeadSearch) AndAlso dtLeadSearch.Rows.Count > 0 Then
                 Dim _Select As StringBuilder = New StringBuilder
 
                 rptPatientMapping.DataSource = dtLeadSearch
@@ -182,7 +182,7 @@ Partial Public Class SM_LeadPatientMapping
             Dim RptBnds As RepeaterItemCollection = rptPatientMapping.Items
             Dim rCntRpt As Integer
             For rCntRpt = 0 To RptBnds.Count - 1 Step 1
-                If Len(DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("hdnPatientId"), HtmlInputHidden).Value) > 0 Then
+                If DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("chkWhetherSelected"), HtmlInputCheckBox).Checked Then
                     DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("txtPatientId"), HtmlInputText).Value = DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("hdnPatientId"), HtmlInputHidden).Value
                     DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("txtPatientId"), HtmlInputText).Attributes.Remove("disabled")
 
