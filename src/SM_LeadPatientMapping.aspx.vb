@@ -21,7 +21,6 @@ Partial Public Class SM_LeadPatientMapping
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
 
-            Dim objGenFun As New GenFunction()
             Dim dtPrcCom As DataTable = New DataTable()
             Dim dtLeadSts As DataTable = New DataTable()
             Dim dtLeadType As DataTable = New DataTable()
@@ -66,7 +65,7 @@ Partial Public Class SM_LeadPatientMapping
             _genFun.RunScript(Me, "DateFunction();dateload();", True)
             _genFun.RunScript(Me, "SetDatatable();", False)
 
-            objGenFun.CheckSession()
+            _genFun.CheckSession()
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , " & "Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
@@ -154,7 +153,6 @@ Partial Public Class SM_LeadPatientMapping
             End If
             dtLeadSearch = objBLeadManagement.LeadeSearch(SarchCndtn)
             If Not IsNothing(dtLeadSearch) AndAlso dtLeadSearch.Rows.Count > 0 Then
-                Dim _Select As StringBuilder = New StringBuilder
 
                 rptPatientMapping.DataSource = dtLeadSearch
                 rptPatientMapping.DataBind()
@@ -176,7 +174,6 @@ Partial Public Class SM_LeadPatientMapping
         Dim Clkval As Boolean = False
         Dim IdxErr As Integer = 0
         Dim CntSltd As Integer = 0
-        Dim SlctCnt As String
 
         If rptPatientMapping.Visible = True Then
             Dim RptBnds As RepeaterItemCollection = rptPatientMapping.Items
@@ -229,7 +226,7 @@ Partial Public Class SM_LeadPatientMapping
         Dim objBPatient As New PatientBLL()
         Try
             Dim ConvertedPtNo As String
-            Dim CntIs, PatReady, RptCnt As Integer
+            Dim CntIs As Integer
             Dim CheckIntg As Boolean
             Dim Ptno As String
             Dim RptBnds As RepeaterItemCollection = rptPatientMapping.Items
@@ -272,14 +269,12 @@ Partial Public Class SM_LeadPatientMapping
 
     Private Function ValidationForPt(Ptno As String) As Boolean
         Try
-            Dim objPatient As New PatientBLL()
             Dim objRegBLL As New RegistrationBLL()
             Dim strPtCode As String = objRegBLL.CheckValidOpNumber(Ptno)
             If strPtCode = "False" Or strPtCode = "0" Then
                 RunScript("ShowError('Warning','No such patient.');", True)
                 Return False
             End If
-            Dim msg As Boolean = False
             Dim strDeathName As String = "" ' Checking if patient is dead
             strDeathName = objRegBLL.CheckDeathOfPatient(Ptno, 0)
             If strDeathName <> "0" Then
@@ -287,12 +282,10 @@ Partial Public Class SM_LeadPatientMapping
                 Return False
             End If
             Dim dtBlockPat As DataTable = New DataTable()
-            Dim _ptmsg As String = ""
 
             Dim _stop As String = ""
             dtBlockPat = objRegBLL.CheckBlockPatient(Ptno)
             If dtBlockPat.Rows.Count > 0 Then
-                _ptmsg = dtBlockPat.Rows(0)("PtMsg").ToString
                 _stop = dtBlockPat.Rows(0)("PTC_STOP").ToString
                 If _stop = "Y" Then
                     RunScript("ShowError('Warning','The patient is blocked.');", True)
@@ -308,8 +301,6 @@ Partial Public Class SM_LeadPatientMapping
     End Function
 
     Protected Sub BTNsaveAll_Click(sender As Object, e As EventArgs) Handles BTNsaveAll.Click
-        Dim objGenFun As New GenFunction()
-        Dim format As System.IFormatProvider = System.Globalization.CultureInfo.CreateSpecificCulture("en-GB").DateTimeFormat
         Dim Ctr As Integer = 0
         Dim objLead As New LeadManagementBLL()
         Try
@@ -370,8 +361,7 @@ Partial Public Class SM_LeadPatientMapping
         If IsDBNull(ObjDate) Then
             _retrndate = ""
         Else
-            Dim objGenFun As New GenFunction
-            _retrndate = objGenFun.GetDateString(CDate(ObjDate), "dd/MM/yyyy")
+            _retrndate = _genFun.GetDateString(CDate(ObjDate), "dd/MM/yyyy")
         End If
 
         Return _retrndate
