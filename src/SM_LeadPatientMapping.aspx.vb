@@ -78,7 +78,7 @@ Partial Public Class SM_LeadPatientMapping
     Private Sub FillRepeater()
         Dim objBLeadManagement As New LeadManagementBLL()
         Dim objBPatient As New PatientBLL()
-        Dim SarchCndtn As String = ""
+        Dim SearchCondition As String = ""
         Dim dtLeadSearch As New DataTable
         Dim FromDate, ToDate As Date
 
@@ -102,56 +102,56 @@ Partial Public Class SM_LeadPatientMapping
                 txtTdate.Focus()
                 Exit Sub
             End If
-            SarchCndtn = " MKLEAD.LDC_MHCODE ='" & IIf(Session("HoCode") <> Nothing, Session("HoCode"), "") & "'"
+            SearchCondition = " MKLEAD.LDC_MHCODE ='" & IIf(Session("HoCode") <> Nothing, Session("HoCode"), "") & "'"
             If cmbWiseSelection.Value <> "" Then
-                SarchCndtn += " and MKLEAD.ldc_for = '" & Replace(cmbWiseSelection.Value, "'", "''") & "'"
+                SearchCondition += " and MKLEAD.ldc_for = '" & Replace(cmbWiseSelection.Value, "'", "''") & "'"
             End If
 
             If txtID.Value.Trim() <> "" And cmbWiseSelection.Value = "P" Then
                 Dim Convpt = objBPatient.PatientNumberConvert(txtID.Value.Trim())
                 txtID.Value = Convpt
-                SarchCndtn += " and MKLEAD.LDC_PTNO = '" & Replace(Convpt, "'", "''") & "'"
+                SearchCondition += " and MKLEAD.LDC_PTNO = '" & Replace(Convpt, "'", "''") & "'"
             End If
 
             If txtID.Value.Trim() <> "" And cmbWiseSelection.Value = "O" Then
                 Dim Convpt = objBPatient.PatientNumberConvert(txtID.Value.Trim())
                 txtID.Value = Convpt
-                SarchCndtn += " and MKLEAD.ENC_REFPTNO = '" & Replace(Convpt, "'", "''") & "'"
+                SearchCondition += " and MKLEAD.ENC_REFPTNO = '" & Replace(Convpt, "'", "''") & "'"
             End If
 
             If txtPtName.Value <> "" Then
-                SarchCndtn += " and  lower(trim(MKLEAD.LDC_PTNAME)) like '%" & txtPtName.Value.ToLower.Replace("'", "''") & "%'"
+                SearchCondition += " and  lower(trim(MKLEAD.LDC_PTNAME)) like '%" & txtPtName.Value.ToLower.Replace("'", "''") & "%'"
             End If
 
             If txtMobile.Value.Trim <> "" Then
-                SarchCndtn += " and  (trim(MKLEAD.LDC_LOPHONE)) like '%" & txtMobile.Value.Replace("'", "''") & "%'"
+                SearchCondition += " and  (trim(MKLEAD.LDC_LOPHONE)) like '%" & txtMobile.Value.Replace("'", "''") & "%'"
             End If
 
             If txtemail.Value.Trim() <> "" Then
-                SarchCndtn += " and  (trim(MKLEAD.LDC_EMAIL)) like '%" & txtemail.Value.Replace("'", "''") & "%'"
+                SearchCondition += " and  (trim(MKLEAD.LDC_EMAIL)) like '%" & txtemail.Value.Replace("'", "''") & "%'"
             End If
             If cmbLeadType.SelectedValue <> "0" Then
-                SarchCndtn += " and MKLEAD.LTC_CODE = '" & Replace(cmbLeadType.SelectedValue, "'", "''") & "'"
+                SearchCondition += " and MKLEAD.LTC_CODE = '" & Replace(cmbLeadType.SelectedValue, "'", "''") & "'"
             End If
             If cmbPrefCom.SelectedValue <> "0" Then
-                SarchCndtn += " and MKLEAD.CTC_CODE = '" & Replace(cmbPrefCom.SelectedValue, "'", "''") & "'"
+                SearchCondition += " and MKLEAD.CTC_CODE = '" & Replace(cmbPrefCom.SelectedValue, "'", "''") & "'"
             End If
             If cmbstatus.SelectedValue <> "0" Then
                 If cmbstatus.SelectedValue = "1" Then
-                    SarchCndtn += " and MKLEAD.LSC_CODE  IS NULL "
+                    SearchCondition += " and MKLEAD.LSC_CODE  IS NULL "
                 Else
-                    SarchCndtn += " and MKLEAD.LSC_CODE = '" & Replace(cmbstatus.SelectedValue, "'", "''") & "'"
+                    SearchCondition += " and MKLEAD.LSC_CODE = '" & Replace(cmbstatus.SelectedValue, "'", "''") & "'"
                 End If
 
             End If
             If chkfwup.Checked = True Then
-                SarchCndtn += " and MKLEAD.LDD_FDATE between to_date('" & FromDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')"
-                SarchCndtn += " and to_date('" & ToDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
+                SearchCondition += " and MKLEAD.LDD_FDATE between to_date('" & FromDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')"
+                SearchCondition += " and to_date('" & ToDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
             Else
-                SarchCndtn += " and MKLEAD.LDD_DATE between to_date('" & FromDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')"
-                SarchCndtn += " and to_date('" & ToDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
+                SearchCondition += " and MKLEAD.LDD_DATE between to_date('" & FromDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')"
+                SearchCondition += " and to_date('" & ToDate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
             End If
-            dtLeadSearch = objBLeadManagement.LeadeSearch(SarchCndtn)
+            dtLeadSearch = objBLeadManagement.LeadSearch(SearchCondition)
             If Not IsNothing(dtLeadSearch) AndAlso dtLeadSearch.Rows.Count > 0 Then
 
                 rptPatientMapping.DataSource = dtLeadSearch
@@ -171,7 +171,7 @@ Partial Public Class SM_LeadPatientMapping
     End Sub
 
     Public Sub RepeaterReFill()
-        Dim Clkval As Boolean = False
+        Dim BlankFound As Boolean = False
         Dim IdxErr As Integer = 0
         Dim CntSltd As Integer = 0
 
@@ -186,9 +186,9 @@ Partial Public Class SM_LeadPatientMapping
                     If Len(DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("hdnPatientId"), HtmlInputHidden).Value) > 0 Then
                         DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("txtPatientId"), HtmlInputText).Value = DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("hdnPatientId"), HtmlInputHidden).Value
                     Else
-                        If Clkval = False Then
+                        If BlankFound = False Then
                             IdxErr = rCntRpt
-                            Clkval = True
+                            BlankFound = True
                         End If
                     End If
                     DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("txtPatientId"), HtmlInputText).Attributes.Remove("disabled")
@@ -227,12 +227,12 @@ Partial Public Class SM_LeadPatientMapping
         Try
             Dim ConvertedPtNo As String
             Dim CntIs As Integer
-            Dim CheckIntg As Boolean
+            Dim IsChecked As Boolean
             Dim Ptno As String
             Dim RptBnds As RepeaterItemCollection = rptPatientMapping.Items
             For CntIs = 0 To RptBnds.Count - 1 Step 1
-                CheckIntg = DirectCast(rptPatientMapping.Items(CntIs).FindControl("chkWhetherSelected"), HtmlInputCheckBox).Checked
-                If CheckIntg = True Then
+                IsChecked = DirectCast(rptPatientMapping.Items(CntIs).FindControl("chkWhetherSelected"), HtmlInputCheckBox).Checked
+                If IsChecked = True Then
                     If Len(DirectCast(rptPatientMapping.Items(CntIs).FindControl("txtPatientID"), HtmlInputText).Value) > 0 Then
                         Ptno = DirectCast(rptPatientMapping.Items(CntIs).FindControl("txtPatientID"), HtmlInputText).Value
 
@@ -318,10 +318,10 @@ Partial Public Class SM_LeadPatientMapping
                 End If
                 Dim RptBnds As RepeaterItemCollection = rptPatientMapping.Items
                 Dim rCntRpt As Integer
-                Dim CheckIntg As Boolean
+                Dim IsChecked As Boolean
                 For rCntRpt = 0 To RptBnds.Count - 1 Step 1
-                    CheckIntg = DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("chkWhetherSelected"), HtmlInputCheckBox).Checked
-                    If CheckIntg = True Then
+                    IsChecked = DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("chkWhetherSelected"), HtmlInputCheckBox).Checked
+                    If IsChecked = True Then
                         Ctr = Ctr + 1
                         If Len(DirectCast(rptPatientMapping.Items(rCntRpt).FindControl("txtPatientID"), HtmlInputText).Value) > 0 Then
                             _Mapping = New LeadPtMapping
@@ -339,9 +339,9 @@ Partial Public Class SM_LeadPatientMapping
                 Exit Sub
             End If
 
-            Dim IsSaveListSucess As Boolean = objLead.SaveLeadPtMapping(_LeadPt)
+            Dim IsSaveListSuccess As Boolean = objLead.SaveLeadPtMapping(_LeadPt)
 
-            If IsSaveListSucess Then
+            If IsSaveListSuccess Then
 
                 _genFun.RunScript(Me, "ShowError('Info','Data saved successfully')", True)
                 RunScript("GetInfo();")

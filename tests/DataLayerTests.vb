@@ -4,21 +4,21 @@
 Public Class DataLayerTests
 
     <Fact>
-    Public Sub LeadeSearch_PendingConditionAndLeadFor()
+    Public Sub LeadSearch_PendingConditionAndLeadFor()
         PutLeads("UT1", {"UT1-1", "Asha", Date.Today, "P", Nothing}, {"UT1-2", "Ravi", Date.Today, "O", "IN"})
-        Dim dt As DataTable = New LeadManagementBLL().LeadeSearch(" MKLEAD.LDC_MHCODE ='UT1' and MKLEAD.LSC_CODE  IS NULL ")
+        Dim dt As DataTable = New LeadManagementBLL().LeadSearch(" MKLEAD.LDC_MHCODE ='UT1' and MKLEAD.LSC_CODE  IS NULL ")
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal("UT1-1", dt.Rows(0)("LDC_SLNO"))
         Assert.Equal("Pending", dt.Rows(0)("Status"))
         Assert.Equal("Self", dt.Rows(0)("LeadFor"))
-        Dim others As DataTable = New LeadManagementBLL().LeadeSearch(" MKLEAD.LDC_MHCODE ='UT1' and MKLEAD.ldc_for = 'O'")
+        Dim others As DataTable = New LeadManagementBLL().LeadSearch(" MKLEAD.LDC_MHCODE ='UT1' and MKLEAD.ldc_for = 'O'")
         Assert.Equal("Others", others.Rows(0)("LeadFor"))
         Assert.Equal("Interested", others.Rows(0)("Status"))
     End Sub
 
     <Fact>
-    Public Sub LeadeSearch_NoMatchGivesAnEmptyTable()
-        Dim dt As DataTable = New LeadManagementBLL().LeadeSearch(" MKLEAD.LDC_MHCODE ='NO-SUCH-HOSPITAL'")
+    Public Sub LeadSearch_NoMatchGivesAnEmptyTable()
+        Dim dt As DataTable = New LeadManagementBLL().LeadSearch(" MKLEAD.LDC_MHCODE ='NO-SUCH-HOSPITAL'")
         Assert.NotNull(dt)
         Assert.Equal(0, dt.Rows.Count)
     End Sub

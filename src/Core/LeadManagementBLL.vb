@@ -24,7 +24,7 @@ Namespace Cylaza.Mediware.CAS.Core
         ''' The leads that match SearchCondition, SQL on MKLEAD that the page builds; it is put after
         ''' WHERE as it is.
         ''' </summary>
-        Public Function LeadeSearch(ByVal SearchCondition As String) As DataTable
+        Public Function LeadSearch(ByVal SearchCondition As String) As DataTable
             Return Database.GetTable("SELECT MKLEAD.LDD_DATE, MKLEAD.LDC_NO, MKLEAD.LDC_SLNO," &
                 " CASE MKLEAD.LDC_FOR WHEN 'P' THEN 'Self' WHEN 'O' THEN 'Others' END AS LeadFor," &
                 " MKLEAD.LDC_PTNAME, MKSALUTATION.SAC_ALIAS, MKLEAD.LDC_TITLE, MKLEAD.LDC_LOPHONE, MKLEAD.LDC_EMAIL," &
